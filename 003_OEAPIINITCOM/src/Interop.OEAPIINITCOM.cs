@@ -61,11 +61,9 @@ namespace OEAPIINITCOM
     }
 
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void IOEInitEvents_OnShutdownOEAPIEventHandler();
 
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void IOEInitEvents_OnInitOEAPIEventHandler();
 
     [ComImport, TypeLibType(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FOleAutomation)]
@@ -137,5 +135,98 @@ namespace OEAPIINITCOM
 
         [MethodImpl(MethodImplOptions.InternalCall)]
         public virtual extern int IsOEAPIActive();
+
+        public virtual extern event IOEInitEvents_OnInitOEAPIEventHandler OnInitOEAPI;
+
+        public virtual extern event IOEInitEvents_OnShutdownOEAPIEventHandler OnShutdownOEAPI;
+    }
+}
+
+namespace OEAPIINITCOM
+{
+    using System;
+    using System.Collections;
+    using System.Runtime.InteropServices;
+    using System.Runtime.InteropServices.ComTypes;
+
+    [ComImport, Guid("12BAF051-264C-464B-9D58-C83B3781DD4B"), CoClass(typeof(OEAPIInitClass))]
+    public interface OEAPIInit : IOEAPIInit, IOEInitEvents_Event
+    {
+    }
+
+    [ComImport, Guid("12BAF072-264C-464B-9D58-C83B3781DD4B"), CoClass(typeof(OEIdentityClass))]
+    public interface OEIdentity : IOEIdentity
+    {
+    }
+
+    [ComImport, Guid("12BAF051-264C-464B-9D58-C83B3781DD4D"), CoClass(typeof(OEAPIInitStateClass))]
+    public interface OEAPIInitState : IOEAPIInitState
+    {
+    }
+
+    /// <summary>
+    /// Adding a handler to an event of the COM object goes through IOEInitEvents_EventProvider,
+    /// which the runtime creates with the object itself.
+    /// </summary>
+    [ComEventInterface(typeof(IOEInitEvents), typeof(IOEInitEvents_EventProvider)), ComVisible(false)]
+    public interface IOEInitEvents_Event
+    {
+        event IOEInitEvents_OnInitOEAPIEventHandler OnInitOEAPI;
+
+        event IOEInitEvents_OnShutdownOEAPIEventHandler OnShutdownOEAPI;
+    }
+
+    /// <summary>
+    /// Each handler gets a sink of its own, advised on the IOEInitEvents connection point; its cookie
+    /// unadvises it again when the handler is removed.
+    /// </summary>
+    internal sealed class IOEInitEvents_EventProvider : IOEInitEvents_Event
+    {
+        private readonly IConnectionPointContainer m_ConnectionPointContainer;
+        private IConnectionPoint m_ConnectionPoint;
+        private readonly ArrayList m_aEventSinkHelpers = new ArrayList();
+
+        internal IOEInitEvents_EventProvider(object pointContainer)
+        {
+            m_ConnectionPointContainer = (IConnectionPointContainer)pointContainer;
+        }
+
+        private IOEInitEvents_SinkHelper Advise()
+        {
+            if (m_ConnectionPoint == null)
+            {
+                Guid eventsGuid = typeof(IOEInitEvents).GUID;
+                m_ConnectionPointContainer.FindConnectionPoint(ref eventsGuid, out m_ConnectionPoint);
+            }
+            IOEInitEvents_SinkHelper sink = new IOEInitEvents_SinkHelper();
+            m_ConnectionPoint.Advise(sink, out sink.m_dwCookie);
+            m_aEventSinkHelpers.Add(sink);
+            return sink;
+        }
+
+        private void Unadvise(Predicate<IOEInitEvents_SinkHelper> handles)
+        {
+            foreach (IOEInitEvents_SinkHelper sink in m_aEventSinkHelpers)
+            {
+                if (handles(sink))
+                {
+                    m_ConnectionPoint.Unadvise(sink.m_dwCookie);
+                    m_aEventSinkHelpers.Remove(sink);
+                    return;
+                }
+            }
+        }
+
+        public event IOEInitEvents_OnInitOEAPIEventHandler OnInitOEAPI
+        {
+            add { lock (this) { Advise().m_OnInitOEAPIDelegate = value; } }
+            remove { lock (this) { Unadvise(sink => sink.m_OnInitOEAPIDelegate != null && sink.m_OnInitOEAPIDelegate.Equals(value)); } }
+        }
+
+        public event IOEInitEvents_OnShutdownOEAPIEventHandler OnShutdownOEAPI
+        {
+            add { lock (this) { Advise().m_OnShutdownOEAPIDelegate = value; } }
+            remove { lock (this) { Unadvise(sink => sink.m_OnShutdownOEAPIDelegate != null && sink.m_OnShutdownOEAPIDelegate.Equals(value)); } }
+        }
     }
 }

@@ -2,12 +2,10 @@
 
 namespace OESTORE {
     /// <summary>
-    /// TypeLibTypeFlags value 16 is FHidden, and ComVisible(false) keeps these delegates out of any
-    /// exported type library. Each delegate gives the managed handler shape for one folder event.
+    /// ComVisible(false) keeps these delegates out of any exported type library. Each delegate gives the managed handler shape for one folder event.
     /// Its parameter list must stay in step with the event method of the same name, or handlers
     /// bound through it will not line up.
     /// </summary>
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(16)))]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void IOEFolderEvents_OnNewMessageEventHandler([System.Runtime.InteropServices.In()] int msgId);
     
@@ -15,11 +13,9 @@ namespace OESTORE {
     /// unread is an int, not a bool, so it crosses as a 32-bit integer and handlers receive the raw
     /// value.
     /// </summary>
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(16)))]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void IOEFolderEvents_OnMessageUnreadChangeEventHandler([System.Runtime.InteropServices.In()] int msgId, [System.Runtime.InteropServices.In()] int unread);
     
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(16)))]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void IOEFolderEvents_OnMessageDeletedEventHandler([System.Runtime.InteropServices.In()] int msgId);
     
@@ -27,7 +23,6 @@ namespace OESTORE {
     /// This event carries no id at all, so a handler that needs to know which folder is affected
     /// must capture that when it subscribes.
     /// </summary>
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(16)))]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void IOEFolderEvents_OnDeletionEventHandler();
     
@@ -170,27 +165,21 @@ namespace OESTORE {
     /// These delegates mirror the event interface above one to one, so a change to a method there
     /// needs the same change here.
     /// </summary>
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(16)))]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void IOEFolderManagerEvents_OnFolderCreatedEventHandler([System.Runtime.InteropServices.In()] int folderId);
     
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(16)))]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void IOEFolderManagerEvents_OnFolderDeletedEventHandler([System.Runtime.InteropServices.In()] int folderId);
     
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(16)))]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void IOEFolderManagerEvents_OnFolderRenamedEventHandler([System.Runtime.InteropServices.In()] int folderId);
     
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(16)))]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void IOEFolderManagerEvents_OnFolderMovedEventHandler([System.Runtime.InteropServices.In()] int folderId);
     
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(16)))]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void IOEFolderManagerEvents_OnFolderUnreadChangedEventHandler([System.Runtime.InteropServices.In()] int folderId);
     
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(16)))]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void IOEFolderManagerEvents_OnNewMessageEventHandler([System.Runtime.InteropServices.In()] int folderId, [System.Runtime.InteropServices.In()] int newMsgId);
     

@@ -242,4 +242,45 @@ namespace OESTORE
             this.m_OnFolderCreatedDelegate = null;
         }
     }
+
+    [ComImport, Guid("12BAF0A1-264C-464B-9D58-C83B3781DD4B")]
+    public interface OEFolder : IOEFolder
+    {
+    }
+
+    [ComImport, Guid("12BAF0B5-264C-464B-9D58-C83B3781DD4B")]
+    public interface OEMessage : IOEMessage
+    {
+    }
+
+    [ComImport, Guid("12BAF0C9-264C-464B-9D58-C83B3781DD4B"), CoClass(typeof(OEFolderManagerClass))]
+    public interface OEFolderManager : IOEFolderManager
+    {
+    }
+
+    /// <summary>
+    /// The class ID is not in these files: it is taken as the interface's Guid plus one in the first
+    /// group, as OEAPIInitClass and OEAPIObjClass follow theirs. The object answers for OEFolderManager
+    /// through QueryInterface when new casts it.
+    /// </summary>
+    [ComImport, Guid("12BAF0CA-264C-464B-9D58-C83B3781DD4B"), TypeLibType(TypeLibTypeFlags.FCanCreate), ClassInterface(ClassInterfaceType.None)]
+    public class OEFolderManagerClass
+    {
+    }
+
+    /// <summary>
+    /// The native values are not in these files; the envelope is taken as the first location.
+    /// </summary>
+    public enum tagOEAPIBODYLOCATION
+    {
+        OEAPIBODYLOCATION_ENVELOPE = 0,
+    }
+
+    public enum tagOEAPIBODYDELFLAGS
+    {
+    }
+
+    public enum tagOEAPIMIMEPROPID
+    {
+    }
 }

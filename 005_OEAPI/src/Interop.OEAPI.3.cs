@@ -192,59 +192,45 @@ namespace OEAPI
     /// parameter list must match the event method with the same suffix exactly, or subscribing to
     /// that event fails.
     /// </summary>
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void IOEAPIObjEvents_OnCurrentMessageChangedEventHandler([In] int msgId);
 
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void IOEAPIObjEvents_OnDatabaseChangeEventHandler([In] tagOE_DATABASE_TRANSACTION dt, [In] int folderId, [In] int objId, [In] int newParentId);
 
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void IOEAPIObjEvents_OnFolderSelectionChangedEventHandler([In] int folderId);
 
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void IOEAPIObjEvents_OnMenuItemClickedEventHandler([In] int menuIndex, [In] int menuItemId);
 
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void IOEAPIObjEvents_OnMessageDownloadFinishedEventHandler();
 
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void IOEAPIObjEvents_OnMessageDownloadStartedEventHandler();
 
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void IOEAPIObjEvents_OnMessageSelectionChangedEventHandler();
 
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void IOEAPIObjEvents_OnMsgWndClosedEventHandler([In] int msgWndId, [In] int isMainWindow);
 
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void IOEAPIObjEvents_OnMsgWndMenuItemClickedEventHandler([In] int menuIndex, [In] int menuItemId, [In] int msgWndId);
 
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void IOEAPIObjEvents_OnNewMessageInOutboxEventHandler([In] int msgId);
 
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void IOEAPIObjEvents_OnNewMsgWndEventHandler([In] int msgWndId);
 
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void IOEAPIObjEvents_OnSendButtonMsgWndClickedEventHandler([In] int msgWndId);
 
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void IOEAPIObjEvents_OnToolbarButtonClickedEventHandler([In] int toolbarId, [In] int buttonId);
 
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void IOEAPIObjEvents_OnToolbarButtonMsgWndClickedEventHandler([In] int toolbarId, [In] int buttonId, [In] int msgWndId);
 
@@ -343,13 +329,11 @@ namespace OEAPI
     /// The parameter list must stay the same as IOEButtonEvents.OnClick.
     /// </summary>
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void IOEButtonEvents_OnClickEventHandler();
 
     /// <summary>
     /// The parameter list must stay the same as IOEButtonEvents.OnMsgWndClick.
     /// </summary>
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void IOEButtonEvents_OnMsgWndClickEventHandler([In] int msgWndId);
 
@@ -410,13 +394,11 @@ namespace OEAPI
     /// The parameter list must stay the same as IOEMenuEvents.OnItemClicked.
     /// </summary>
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void IOEMenuEvents_OnItemClickedEventHandler([In] int itemId);
 
     /// <summary>
     /// The parameter list must stay the same as IOEMenuEvents.OnMsgWndItemClicked.
     /// </summary>
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void IOEMenuEvents_OnMsgWndItemClickedEventHandler([In] int itemId, [In] int msgWndId);
 }

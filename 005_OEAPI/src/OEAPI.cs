@@ -359,5 +359,104 @@ namespace OEAPI
         [return: MarshalAs(UnmanagedType.Interface)]
         [MethodImpl(MethodImplOptions.InternalCall)]
         public virtual extern OEToolbar GetToolbar([In] int toolbarId);
+        public virtual extern event IOEAPIObjEvents_OnNewMessageInOutboxEventHandler OnNewMessageInOutbox;
+    }
+
+    [ComImport, Guid("12BAF137-264C-464B-9D58-C83B3781DD4C"), CoClass(typeof(OEAPIObjClass))]
+    public interface OEAPIObj : IOEAPIObj, IOEAPIObjEvents_Event
+    {
+    }
+
+    [ComImport, Guid("12BAF158-264C-464B-9D58-C83B3781DD4C")]
+    public interface OEMenuItem : IOEMenuItem
+    {
+    }
+
+    [ComImport, Guid("12BAF168-264C-464B-9D58-C83B3781DD4C")]
+    public interface OEMenu : IOEMenu
+    {
+    }
+
+    [ComImport, Guid("12BAF15B-264C-464B-9D58-C83B3781DD4C")]
+    public interface OEMsgWnd : IOEMsgWnd
+    {
+    }
+
+    [ComImport, Guid("12BAF140-264C-464B-9D58-C83B3781DD4C")]
+    public interface OEToolbar : IOEToolbar
+    {
+    }
+
+    [ComImport, Guid("12BAF144-264C-464B-9D58-C83B3781DD4C")]
+    public interface OEButton : IOEButton
+    {
+    }
+
+    public enum tagWNDSTYLE
+    {
+    }
+
+    public enum tagOE_DATABASE_TRANSACTION
+    {
+    }
+
+    /// <summary>
+    /// Adding a handler to an event of the COM object goes through IOEAPIObjEvents_EventProvider,
+    /// which the runtime creates with the object itself.
+    /// </summary>
+    [ComEventInterface(typeof(IOEAPIObjEvents), typeof(IOEAPIObjEvents_EventProvider)), ComVisible(false)]
+    public interface IOEAPIObjEvents_Event
+    {
+        event IOEAPIObjEvents_OnNewMessageInOutboxEventHandler OnNewMessageInOutbox;
+    }
+
+    /// <summary>
+    /// Each handler gets a sink of its own, advised on the IOEAPIObjEvents connection point; its
+    /// cookie unadvises it again when the handler is removed.
+    /// </summary>
+    internal sealed class IOEAPIObjEvents_EventProvider : IOEAPIObjEvents_Event
+    {
+        private readonly System.Runtime.InteropServices.ComTypes.IConnectionPointContainer m_ConnectionPointContainer;
+        private System.Runtime.InteropServices.ComTypes.IConnectionPoint m_ConnectionPoint;
+        private readonly System.Collections.ArrayList m_aEventSinkHelpers = new System.Collections.ArrayList();
+
+        internal IOEAPIObjEvents_EventProvider(object pointContainer)
+        {
+            m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)pointContainer;
+        }
+
+        public event IOEAPIObjEvents_OnNewMessageInOutboxEventHandler OnNewMessageInOutbox
+        {
+            add
+            {
+                lock (this)
+                {
+                    if (m_ConnectionPoint == null)
+                    {
+                        Guid eventsGuid = typeof(IOEAPIObjEvents).GUID;
+                        m_ConnectionPointContainer.FindConnectionPoint(ref eventsGuid, out m_ConnectionPoint);
+                    }
+                    IOEAPIObjEvents_SinkHelper sink = new IOEAPIObjEvents_SinkHelper();
+                    m_ConnectionPoint.Advise(sink, out sink.m_dwCookie);
+                    sink.m_OnNewMessageInOutboxDelegate = value;
+                    m_aEventSinkHelpers.Add(sink);
+                }
+            }
+            remove
+            {
+                lock (this)
+                {
+                    foreach (IOEAPIObjEvents_SinkHelper sink in m_aEventSinkHelpers)
+                    {
+                        if (sink.m_OnNewMessageInOutboxDelegate != null && sink.m_OnNewMessageInOutboxDelegate.Equals(value))
+                        {
+                            m_ConnectionPoint.Unadvise(sink.m_dwCookie);
+                            m_aEventSinkHelpers.Remove(sink);
+                            return;
+                        }
+                    }
+                }
+            }
+        }
     }
 }
