@@ -1,0 +1,7 @@
+#!/usr/bin/env bash
+# Builds every part, the stand-ins and the examples, then runs all tests under Mono and Xvfb.
+set -euo pipefail
+cd "$(dirname "$0")"
+dotnet build symeRa.slnx
+xvfb-run -a mono "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" \
+    001_symeRa/tests/bin/Debug/net48/symeRa.Tests.dll
