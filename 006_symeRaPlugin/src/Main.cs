@@ -16,6 +16,27 @@ namespace symeRaPlugin
 
         int OEAPIid;
 
+        /// <summary>
+        /// The API creates the plug-in by its ProgId; its init and shutdown reach the plug-in here.
+        /// </summary>
+        public Main()
+        {
+            oeInit = new OEAPIINITCOM.OEAPIInit();
+            oeInit.OnInitOEAPI += OnInitOEAPI;
+            oeInit.OnShutdownOEAPI += OnShutdownOEAPI;
+        }
+
+        /// <summary>
+        /// method that connects to the API once it is ready, and listens for new Outbox messages
+        /// </summary>
+        private void OnInitOEAPI()
+        {
+            myOEAPI = new OEAPIObjClass();
+            OEAPIid = myOEAPI.GetID();
+            myFolman = new OESTORE.OEFolderManager();
+            myOEAPI.OnNewMessageInOutbox += OnOutbox;
+        }
+
         [DllImport("kernel32.dll")]
         private static extern void OutputDebugString(string str);
 
