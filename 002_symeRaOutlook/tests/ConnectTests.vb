@@ -32,6 +32,24 @@ Public Class ConnectTests
         Assert.Equal("Hi" & vbCrLf & vbCrLf & tag("text"), send("IPM.Note", 1, "Hi").Body)
     End Sub
 
+    ''' <summary>
+    ''' The key is named as the add-in names it: under Mono, a key opened by another name is a copy of
+    ''' its own in this process, which doesn't see what the other wrote.
+    ''' </summary>
+    <Fact>
+    Public Sub WithDebugSetTheMailIsStillTagged()
+        Using settings As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\\symeRa")
+            settings.SetValue("Debug", "1")
+        End Using
+        Try
+            Assert.Equal("<p>Hi</p>" & tag("html"), send("IPM.Note", 2, "<p>Hi</p>" & vbCrLf).HTMLBody)
+        Finally
+            Using settings As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\\symeRa")
+                settings.DeleteValue("Debug")
+            End Using
+        End Try
+    End Sub
+
     <Theory>
     <InlineData("IPM.Note", 3)>
     <InlineData("IPM.Appointment", 1)>

@@ -41,6 +41,24 @@ public class MainTests
     }
 
     [Fact]
+    public void WithDebugSetTheMessageIsStillTagged()
+    {
+        using (RegistryKey settings = Registry.CurrentUser.CreateSubKey("Software\\symeRa"))
+            settings.SetValue("Debug", "1");
+        try
+        {
+            OESTORE.OEMessage stored = sendThroughOutbox("Bob <bob@example.com>", "Alice <alice@example.com>", null, "Hi");
+
+            Assert.Equal("Hi\n\n" + tag("alice@example.com", "bob@example.com", "Hi", "text"), stored.GetBodyText(stored.GetPlainBody()));
+        }
+        finally
+        {
+            using (RegistryKey settings = Registry.CurrentUser.CreateSubKey("Software\\symeRa"))
+                settings.DeleteValue("Debug");
+        }
+    }
+
+    [Fact]
     public void RegistrationListsThePluginAndUnregistrationRemovesIt()
     {
         symeRaPlugin.Main.RegisterFunction(typeof(symeRaPlugin.Main));

@@ -38,6 +38,13 @@ Public Class SafeMailItem
             Return Item.Recipients
         End Get
     End Property
+
+    ''' <summary>
+    ''' Saves the wrapped item.
+    ''' </summary>
+    Public Sub Save()
+        Item.Save()
+    End Sub
 End Class
 
 Public Class RDOSession
