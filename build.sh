@@ -7,4 +7,6 @@ dotnet build symeRa.slnx
 xvfb-run -a mono "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" \
     001_symeRa/tests/bin/Debug/net48/symeRa.Tests.dll \
     002_symeRaOutlook/tests/bin/Debug/net48/symeRaOutlook.Tests.dll \
+    003_OEAPIINITCOM/tests/bin/Debug/net48/Interop.OEAPIINITCOM.Tests.dll \
+    005_OEAPI/tests/bin/Debug/net48/Interop.OEAPI.Tests.dll \
     006_symeRaPlugin/tests/bin/Debug/net48/symeRaPlugin.Tests.dll -noshadow
