@@ -15,7 +15,7 @@ static class Program
             return 2;
         }
         symeRaPlugin.Main.RegisterFunction(typeof(symeRaPlugin.Main));
-        printPlugins("registered");
+        printPlugins("after registration");
         using (RegistryKey plugins = Registry.CurrentUser.OpenSubKey("Software\\Nektra\\OEAPI\\Plugins"))
             foreach (string name in plugins.GetValueNames())
                 Interaction.CreateObject((string)plugins.GetValue(name));
@@ -29,14 +29,16 @@ static class Program
         OEAPIINITCOM.OEAPIInit.FireShutdown();
 
         symeRaPlugin.Main.UnregisterFunction(typeof(symeRaPlugin.Main));
-        printPlugins("unregistered");
+        printPlugins("after unregistration");
         return 0;
     }
 
     static void printPlugins(string when)
     {
+        string listed = "";
         using (RegistryKey plugins = Registry.CurrentUser.OpenSubKey("Software\\Nektra\\OEAPI\\Plugins"))
             foreach (string name in plugins.GetValueNames())
-                Console.WriteLine("Plug-in " + when + ": " + name + " = " + plugins.GetValue(name));
+                listed += " " + name + " = " + plugins.GetValue(name);
+        Console.WriteLine("Plug-ins " + when + ":" + (listed == "" ? " (none)" : listed));
     }
 }
