@@ -1,8 +1,10 @@
 namespace OEAPI
 {
     using System;
+    using System.Collections;
     using System.Runtime.CompilerServices;
     using System.Runtime.InteropServices;
+    using System.Runtime.InteropServices.ComTypes;
 
     /// <summary>
     /// TypeLibType 4352 combines the Dual and OleAutomation flags (0x1000 | 0x100), so calls bind
@@ -416,13 +418,13 @@ namespace OEAPI
     /// </summary>
     internal sealed class IOEAPIObjEvents_EventProvider : IOEAPIObjEvents_Event
     {
-        private readonly System.Runtime.InteropServices.ComTypes.IConnectionPointContainer m_ConnectionPointContainer;
-        private System.Runtime.InteropServices.ComTypes.IConnectionPoint m_ConnectionPoint;
-        private readonly System.Collections.ArrayList m_aEventSinkHelpers = new System.Collections.ArrayList();
+        private readonly IConnectionPointContainer m_ConnectionPointContainer;
+        private IConnectionPoint m_ConnectionPoint;
+        private readonly ArrayList m_aEventSinkHelpers = new ArrayList();
 
         internal IOEAPIObjEvents_EventProvider(object pointContainer)
         {
-            m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)pointContainer;
+            m_ConnectionPointContainer = (IConnectionPointContainer)pointContainer;
         }
 
         public event IOEAPIObjEvents_OnNewMessageInOutboxEventHandler OnNewMessageInOutbox
