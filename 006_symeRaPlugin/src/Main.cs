@@ -52,6 +52,7 @@ namespace symeRaPlugin
                 if(key.GetValue("Debug") != null){
                     OutputDebugString(strMessage);
                 }
+                key.Close();
             }
         }
 
@@ -76,6 +77,7 @@ namespace symeRaPlugin
             // The host finds the plugin by this value, which maps the plugin name to its COM
             // ProgID.
             key.SetValue("symeRaPlugin","symeRaPlugin.Main");
+            key.Close();
         }
 
         /// <summary>
@@ -186,7 +188,7 @@ namespace symeRaPlugin
 
             try
             {
-                strAddress = Regex.Match(strEmailString, " \\<\\b([A-Z0-9._%+-]+@[A-Z0-9.-]+\\.[A-Z]{2,4}\\b)\\>", RegexOptions.IgnoreCase | RegexOptions.IgnorePatternWhitespace).Groups[1].Value;
+                strAddress = Regex.Match(strEmailString, " \\<?\\b([A-Z0-9._%+-]+@[A-Z0-9.-]+\\.[A-Z]{2,}\\b)\\>?", RegexOptions.IgnoreCase | RegexOptions.IgnorePatternWhitespace).Groups[1].Value;
                 return strAddress;
             }
             catch

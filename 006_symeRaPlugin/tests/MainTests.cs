@@ -36,8 +36,16 @@ public class MainTests
     {
         OESTORE.OEMessage stored = sendThroughOutbox("Bob Smith <bob@example.com>", "alice@example.com", null, "Hi");
 
-        Assert.Equal("Hi\n\n" + tag("", "bob@example.com", "Hi", "text"), stored.GetBodyText(stored.GetPlainBody()));
+        Assert.Equal("Hi\n\n" + tag("alice@example.com", "bob@example.com", "Hi", "text"), stored.GetBodyText(stored.GetPlainBody()));
         Assert.Equal(0, stored.GetHTMLBody());
+    }
+
+    [Fact]
+    public void AddressesWithLongTopLevelDomainsReachTheTag()
+    {
+        OESTORE.OEMessage stored = sendThroughOutbox("Bob <bob@example.museum>", "Alice <alice@example.travel>", null, "Hi");
+
+        Assert.Equal("Hi\n\n" + tag("alice@example.travel", "bob@example.museum", "Hi", "text"), stored.GetBodyText(stored.GetPlainBody()));
     }
 
     [Fact]
