@@ -170,6 +170,8 @@ Public Class Connect
         End Try
     End Function
     Public Function getToAddress(ByVal objMsg As Object) As String
+        Dim objSession As RDOSession = Nothing
+        Dim objMessage As SafeMailItem = Nothing
         Try
 
             '*************************************************************************************************
@@ -177,8 +179,8 @@ Public Class Connect
             '*************************************************************************************************
             'SET REDMPTION MODULES
             '**************************************************************************************************
-            Dim objSession As RDOSession = New RDOSession
-            Dim objMessage As SafeMailItem = New SafeMailItem
+            objSession = New RDOSession
+            objMessage = New SafeMailItem
             '***************************************************************************************************
             'GRAB OUTLOOK OBJECT SO "TO" INFORMATION CHANGED IN THE TO ADDRESS
             ' CAN BE
@@ -242,6 +244,10 @@ Public Class Connect
         Catch ex As Exception
             ' Any failure here leaves the result as Nothing, which is passed on as the to address.
             writeDebug(ex.ToString)
+            ' The failure skipped the log off and the releases above.
+            If Not IsNothing(objSession) AndAlso objSession.LoggedOn AndAlso Left(m_olOutlook.Version, 2) = "9." Then objSession.Logoff()
+            If Not IsNothing(objMessage) AndAlso Marshal.IsComObject(objMessage) Then Marshal.ReleaseComObject(objMessage)
+            If Not IsNothing(objSession) AndAlso Marshal.IsComObject(objSession) Then Marshal.ReleaseComObject(objSession)
         End Try
     End Function
     ''' <summary>
@@ -267,6 +273,7 @@ Public Class Connect
             Dim RegKey As RegistryKey = Registry.CurrentUser
             RegKey = RegKey.OpenSubKey("Software\\symeRa", True)
             getRegSetting = RegKey.GetValue(strSubKey)
+            RegKey.Close()
         Catch ex As Exception
         End Try
     End Function

@@ -64,6 +64,12 @@ Public Class RDOSession
         MAPIOBJECT = Nothing
     End Sub
 
+    Public ReadOnly Property LoggedOn As Boolean
+        Get
+            Return MAPIOBJECT IsNot Nothing
+        End Get
+    End Property
+
     Public ReadOnly Property CurrentUser As RDOAddressEntry
         Get
             Return New RDOAddressEntry(CType(MAPIOBJECT, Outlook9.MAPIProfile).SMTPAddress)
