@@ -7,11 +7,11 @@ namespace OEAPI
     using System.Runtime.InteropServices.ComTypes;
 
     /// <summary>
-    /// TypeLibType 4352 combines the Dual and OleAutomation flags (0x1000 | 0x100), so calls bind
-    /// through the vtable. The member order below must match the native interface slot order;
-    /// reordering or inserting members shifts every later call onto the wrong native method.
+    /// With no InterfaceType this interface is dual, so calls bind through the vtable. The member
+    /// order below must match the native interface slot order; reordering or inserting members
+    /// shifts every later call onto the wrong native method.
     /// </summary>
-    [ComImport, TypeLibType((short) 4352), Guid("12BAF158-264C-464B-9D58-C83B3781DD4C")]
+    [ComImport, TypeLibType(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FOleAutomation), Guid("12BAF158-264C-464B-9D58-C83B3781DD4C")]
     public interface IOEMenuItem
     {
         /// <summary>
@@ -61,11 +61,11 @@ namespace OEAPI
     }
 
     /// <summary>
-    /// InterfaceType(2) makes this a dispinterface, so events are delivered through
+    /// InterfaceIsIDispatch makes this a dispinterface, so events are delivered through
     /// IDispatch::Invoke by DispId. The DispId values, not the member order, must match the native
     /// source interface.
     /// </summary>
-    [ComImport, Guid("12BAF157-264C-464B-9D58-C83B3781DD4C"), TypeLibType((short) 0x1000), InterfaceType(2)]
+    [ComImport, Guid("12BAF157-264C-464B-9D58-C83B3781DD4C"), TypeLibType(TypeLibTypeFlags.FDispatchable), InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
     public interface IOEMenuItemEvents
     {
         [MethodImpl(MethodImplOptions.InternalCall), DispId(1)]
@@ -88,7 +88,7 @@ namespace OEAPI
     /// This has the same dual-interface layout rule as IOEMenuItem: the vtable order of the members
     /// below is fixed by the native side.
     /// </summary>
-    [ComImport, Guid("12BAF15B-264C-464B-9D58-C83B3781DD4C"), TypeLibType((short) 4352)]
+    [ComImport, Guid("12BAF15B-264C-464B-9D58-C83B3781DD4C"), TypeLibType(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FOleAutomation)]
     public interface IOEMsgWnd
     {
         [return: MarshalAs(UnmanagedType.BStr)]
@@ -166,7 +166,7 @@ namespace OEAPI
     /// This is a dispinterface, so handlers are matched by DispId. OnClose reports its window kind
     /// as an int flag.
     /// </summary>
-    [ComImport, Guid("12BAF15A-264C-464B-9D58-C83B3781DD4C"), TypeLibType((short) 0x1000), InterfaceType(2)]
+    [ComImport, Guid("12BAF15A-264C-464B-9D58-C83B3781DD4C"), TypeLibType(TypeLibTypeFlags.FDispatchable), InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
     public interface IOEMsgWndEvents
     {
         [MethodImpl(MethodImplOptions.InternalCall), DispId(1)]
@@ -189,7 +189,7 @@ namespace OEAPI
     /// <summary>
     /// This is a dual interface, so member order must match the native vtable.
     /// </summary>
-    [ComImport, Guid("12BAF140-264C-464B-9D58-C83B3781DD4C"), TypeLibType((short) 4352)]
+    [ComImport, Guid("12BAF140-264C-464B-9D58-C83B3781DD4C"), TypeLibType(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FOleAutomation)]
     public interface IOEToolbar
     {
         [MethodImpl(MethodImplOptions.InternalCall)]
@@ -248,7 +248,7 @@ namespace OEAPI
         int GetPictureSize(out int cx, out int cy);
     }
 
-    [ComImport, Guid("12BAF155-264C-464B-9D58-C83B3781DD4C"), TypeLibType((short) 0x1000), InterfaceType(2)]
+    [ComImport, Guid("12BAF155-264C-464B-9D58-C83B3781DD4C"), TypeLibType(TypeLibTypeFlags.FDispatchable), InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
     public interface IOEToolbarEvents
     {
         [MethodImpl(MethodImplOptions.InternalCall), DispId(1)]
@@ -264,11 +264,11 @@ namespace OEAPI
     public delegate void IOEToolbarEvents_OnButtonMsgWndClickedEventHandler([In] int buttonId, [In] int msgWndId);
 
     /// <summary>
-    /// ClassInterface(0) means no class interface is generated; members are reached through
+    /// ClassInterfaceType.None means no class interface is generated; members are reached through
     /// IOEAPIObj. ComSourceInterfaces names the event interface with a double-NUL terminated list,
     /// which is the format that attribute requires.
     /// </summary>
-    [ComImport, TypeLibType((short) 2), Guid("12BAF138-264C-464B-9D58-C83B3781DD4C"), ComSourceInterfaces("OEAPI.IOEAPIObjEvents\0\0"), ClassInterface((short) 0)]
+    [ComImport, TypeLibType(TypeLibTypeFlags.FCanCreate), Guid("12BAF138-264C-464B-9D58-C83B3781DD4C"), ComSourceInterfaces("OEAPI.IOEAPIObjEvents\0\0"), ClassInterface(ClassInterfaceType.None)]
     public class OEAPIObjClass : IOEAPIObj, OEAPIObj, IOEAPIObjEvents_Event
     {
         /// <summary>

@@ -30,7 +30,7 @@ namespace OESTORE {
     /// IOEFolderManager Interface
     /// </summary>
     [System.Runtime.InteropServices.GuidAttribute("12BAF0C9-264C-464B-9D58-C83B3781DD4B")]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(4352)))]
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable | System.Runtime.InteropServices.TypeLibTypeFlags.FOleAutomation)]
     [System.Runtime.InteropServices.ComImport()]
     public interface IOEFolderManager {
         
@@ -38,8 +38,8 @@ namespace OESTORE {
         /// This interface has no InterfaceTypeAttribute, so as a ComImport it is dual and
         /// early-bound calls go through the vtable in declaration order. Inserting, removing or
         /// reordering members shifts every later slot, and calls then land on the wrong native
-        /// method. Flag 4352 is FDispatchable together with FOleAutomation. InternalCall marks the
-        /// bodiless members, which the runtime supplies through the COM wrapper.
+        /// method. InternalCall marks the bodiless members, which the runtime supplies through the
+        /// COM wrapper.
         /// </summary>
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         void ActivateGlobalNotification();
@@ -121,13 +121,13 @@ namespace OESTORE {
     /// _IOEFolderManagerEvents Interface
     /// </summary>
     [System.Runtime.InteropServices.GuidAttribute("12BAF091-264C-464B-9D58-C83B3781DD4B")]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(4096)))]
-    [System.Runtime.InteropServices.InterfaceTypeAttribute(((short)(2)))]
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable)]
+    [System.Runtime.InteropServices.InterfaceTypeAttribute(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)]
     [System.Runtime.InteropServices.ComImport()]
     public interface IOEFolderManagerEvents {
         
         /// <summary>
-        /// InterfaceType 2 makes this interface IDispatch-only, and flag 4096 is FDispatchable.
+        /// InterfaceIsIDispatch makes this interface IDispatch-only.
         /// Calls arrive by DispId rather than by member order. The ids 1 to 6 must match the
         /// dispatch ids the event source fires, while the order of declaration here does not
         /// matter.
@@ -187,7 +187,7 @@ namespace OESTORE {
     /// IOEMessage Interface
     /// </summary>
     [System.Runtime.InteropServices.GuidAttribute("12BAF0B5-264C-464B-9D58-C83B3781DD4B")]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(4352)))]
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable | System.Runtime.InteropServices.TypeLibTypeFlags.FOleAutomation)]
     [System.Runtime.InteropServices.ComImport()]
     public interface IOEMessage {
         
