@@ -12,7 +12,7 @@ namespace symeRaPlugin
     {
         private OEAPIINITCOM.OEAPIInit oeInit;
         private OEAPIObjClass myOEAPI;
-        private OESTORE.OEFolderManager myFolman;
+        private OESTORE.OEFolderManager myFolderManager;
 
         int OEAPIid;
 
@@ -33,7 +33,7 @@ namespace symeRaPlugin
         {
             myOEAPI = new OEAPIObjClass();
             OEAPIid = myOEAPI.GetID();
-            myFolman = new OESTORE.OEFolderManager();
+            myFolderManager = new OESTORE.OEFolderManager();
             myOEAPI.OnNewMessageInOutbox += OnOutbox;
         }
 
@@ -112,12 +112,12 @@ namespace symeRaPlugin
             int bodyHandle;
             string strTagText, strBody;
             string strNewTo, strNewFrom;
-            int hr;
+            int exist;
             int propHandle;
             
-            rewardTagGenerator.clsGenerator RTG = new rewardTagGenerator.clsGenerator();
+            rewardTagGenerator.clsGenerator rewardTagCreator = new rewardTagGenerator.clsGenerator();
 
-            OESTORE.OEFolder outboxFolder = myFolman.GetOutboxFolder();
+            OESTORE.OEFolder outboxFolder = myFolderManager.GetOutboxFolder();
 
 
             myMessage = outboxFolder.GetMessage(msgId);
@@ -129,9 +129,9 @@ namespace symeRaPlugin
             //get the envelope 
             propHandle = myMessage.GetBodyHandle(0, OESTORE.tagOEAPIBODYLOCATION.OEAPIBODYLOCATION_ENVELOPE);
             //extract the email addresses
-            strNewTo = extractEmailAddress(myMessage.GetBodyPropByName(propHandle, "To", out hr));
+            strNewTo = extractEmailAddress(myMessage.GetBodyPropByName(propHandle, "To", out exist));
             writeDebug("NEWTO: " + strNewTo);
-            strNewFrom = extractEmailAddress(myMessage.GetBodyPropByName(propHandle, "From", out hr));
+            strNewFrom = extractEmailAddress(myMessage.GetBodyPropByName(propHandle, "From", out exist));
             writeDebug("NEWFROM: " + strNewFrom);
 
             // A null HTML body means the message is plain text only, so the tag goes into the
@@ -139,7 +139,7 @@ namespace symeRaPlugin
             if (strHTML != null)
             {
                 writeDebug("USINGHTML: " + strHTML);
-                strTagText = RTG.generaterewardTag(strNewFrom, strNewTo, strHTML, "html", "2");
+                strTagText = rewardTagCreator.generaterewardTag(strNewFrom, strNewTo, strHTML, "html", "2");
                 myMessage.SetBodyText(bodyHandle, strHTML + strTagText, "", "");
             }
             else
@@ -147,7 +147,7 @@ namespace symeRaPlugin
                 //get plain text format body
                 bodyHandle = myMessage.GetPlainBody();
                 strBody = myMessage.GetBodyText(bodyHandle);
-                strTagText = RTG.generaterewardTag(strNewFrom, strNewTo, strBody, "text", "2");
+                strTagText = rewardTagCreator.generaterewardTag(strNewFrom, strNewTo, strBody, "text", "2");
                 // Plain text needs the blank line to set the tag apart. The HTML branch appends
                 // the tag directly with no separator.
                 myMessage.SetBodyText(bodyHandle, strBody + "\n\n" + strTagText, "", "" );
@@ -173,7 +173,7 @@ namespace symeRaPlugin
         {
             writeDebug("Shutdown");
             myOEAPI = null;
-            myFolman = null;
+            myFolderManager = null;
             // Two collect and finalize passes let objects freed by the first round of finalizers
             // be reclaimed too, so COM references are dropped before the host shuts down.
             GC.Collect();
@@ -184,17 +184,13 @@ namespace symeRaPlugin
 
         private string extractEmailAddress(string strEmailString)
         {
-            string strAddress = null;
-
             try
             {
-                strAddress = Regex.Match(strEmailString, " \\<?\\b([A-Z0-9._%+-]+@[A-Z0-9.-]+\\.[A-Z]{2,}\\b)\\>?", RegexOptions.IgnoreCase | RegexOptions.IgnorePatternWhitespace).Groups[1].Value;
-                return strAddress;
+                return Regex.Match(strEmailString, " \\<?\\b([A-Z0-9._%+-]+@[A-Z0-9.-]+\\.[A-Z]{2,}\\b)\\>?", RegexOptions.IgnoreCase | RegexOptions.IgnorePatternWhitespace).Groups[1].Value;
             }
             catch
             {
-                strAddress = "";
-                return strAddress;
+                return "";
             }                                   
          }
          #endregion
