@@ -67,9 +67,7 @@ Partial Public Class frmSignIn
     End Sub
 
     Private Sub lnkForgot_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkForgot.LinkClicked
-        Dim strUrl As String
-        strUrl = "http://www.symera.com/forgot"
-        System.Diagnostics.Process.Start(strUrl)
+        System.Diagnostics.Process.Start("http://www.symera.com/forgot")
     End Sub
 
     Private Sub frmSignIn_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -268,11 +268,11 @@ Public Class Connect
     ''' The result is an untyped Object. A missing key or value, or any registry error, leaves it
     ''' Nothing, which counts as empty in writeDebug, so debug output stays off.
     ''' </summary>
-    Function getRegSetting(ByVal strSubKey As String)
+    Function getRegSetting(ByVal strName As String)
         Try
             Dim RegKey As RegistryKey = Registry.CurrentUser
-            RegKey = RegKey.OpenSubKey("Software\\symeRa", True)
-            getRegSetting = RegKey.GetValue(strSubKey)
+            RegKey = RegKey.OpenSubKey("Software\symeRa", True)
+            getRegSetting = RegKey.GetValue(strName)
             RegKey.Close()
         Catch ex As Exception
         End Try

@@ -38,13 +38,13 @@ Public Class ConnectTests
     ''' </summary>
     <Fact>
     Public Sub WithDebugSetTheMailIsStillTagged()
-        Using settings As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\\symeRa")
+        Using settings As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\symeRa")
             settings.SetValue("Debug", "1")
         End Using
         Try
             Assert.Equal("<p>Hi</p>" & tag("html"), send("IPM.Note", 2, "<p>Hi</p>" & vbCrLf).HTMLBody)
         Finally
-            Using settings As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\\symeRa")
+            Using settings As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\symeRa")
                 settings.DeleteValue("Debug")
             End Using
         End Try
