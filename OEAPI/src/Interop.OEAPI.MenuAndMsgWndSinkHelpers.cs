@@ -24,13 +24,13 @@ namespace OEAPI
         /// </summary>
         public int m_dwCookie;
 
-        public void OnMsgWndClick(int a)
+        public void OnMsgWndClick(int msgWndId)
         {
             // Events may arrive before any handler is attached or after one is cleared, so an
             // unset delegate makes the event a no-op instead of a NullReferenceException.
             if ((this.m_OnMsgWndClickDelegate != null))
             {
-                this.m_OnMsgWndClickDelegate(a);
+                this.m_OnMsgWndClickDelegate(msgWndId);
             }
         }
 
@@ -70,27 +70,27 @@ namespace OEAPI
 
         public int m_dwCookie;
 
-        public void OnClose(int a)
+        public void OnClose(int isMainWindow)
         {
             if ((this.m_OnCloseDelegate != null))
             {
-                this.m_OnCloseDelegate(a);
+                this.m_OnCloseDelegate(isMainWindow);
             }
         }
 
-        public void OnMenuItemClicked(int a, int b)
+        public void OnMenuItemClicked(int menuIndex, int menuItemId)
         {
             if ((this.m_OnMenuItemClickedDelegate != null))
             {
-                this.m_OnMenuItemClickedDelegate(a, b);
+                this.m_OnMenuItemClickedDelegate(menuIndex, menuItemId);
             }
         }
 
-        public void OnToolbarButtonClicked(int a, int b)
+        public void OnToolbarButtonClicked(int toolbarId, int buttonId)
         {
             if ((this.m_OnToolbarButtonClickedDelegate != null))
             {
-                this.m_OnToolbarButtonClickedDelegate(a, b);
+                this.m_OnToolbarButtonClickedDelegate(toolbarId, buttonId);
             }
         }
 
@@ -116,19 +116,19 @@ namespace OEAPI
 
         public int m_dwCookie;
 
-        public void OnMsgWndItemClicked(int a, int b)
+        public void OnMsgWndItemClicked(int itemId, int msgWndId)
         {
             if ((this.m_OnMsgWndItemClickedDelegate != null))
             {
-                this.m_OnMsgWndItemClickedDelegate(a, b);
+                this.m_OnMsgWndItemClickedDelegate(itemId, msgWndId);
             }
         }
 
-        public void OnItemClicked(int a)
+        public void OnItemClicked(int itemId)
         {
             if ((this.m_OnItemClickedDelegate != null))
             {
-                this.m_OnItemClickedDelegate(a);
+                this.m_OnItemClickedDelegate(itemId);
             }
         }
 

@@ -18,13 +18,13 @@ namespace OEAPI
         /// </summary>
         public int m_dwCookie;
 
-        public void OnMsgWndClick(int a)
+        public void OnMsgWndClick(int msgWndId)
         {
             // A delegate that is null means nobody subscribed, so the callback is dropped rather
             // than throwing NullReferenceException back across the COM boundary.
             if (this.m_OnMsgWndClickDelegate != null)
             {
-                this.m_OnMsgWndClickDelegate(a);
+                this.m_OnMsgWndClickDelegate(msgWndId);
             }
         }
 
@@ -76,14 +76,14 @@ namespace OEAPI
         /// </summary>
         public int m_dwCookie;
 
-        public void OnMsgWndMenuItemClicked(int a, int b, int c)
+        public void OnMsgWndMenuItemClicked(int menuIndex, int menuItemId, int msgWndId)
         {
             if (this.m_OnMsgWndMenuItemClickedDelegate != null)
             {
                 // The delegate is invoked synchronously on the thread that delivered the COM call.
                 // An exception from a handler therefore travels back to the caller that raised the
                 // event.
-                this.m_OnMsgWndMenuItemClickedDelegate(a, b, c);
+                this.m_OnMsgWndMenuItemClickedDelegate(menuIndex, menuItemId, msgWndId);
             }
         }
 
@@ -91,51 +91,51 @@ namespace OEAPI
         /// The transaction value and the three integers are passed through exactly as received,
         /// with no checking or conversion.
         /// </summary>
-        public void OnDatabaseChange(tagOE_DATABASE_TRANSACTION a, int b, int c, int d)
+        public void OnDatabaseChange(tagOE_DATABASE_TRANSACTION dt, int folderId, int objId, int newParentId)
         {
             if (this.m_OnDatabaseChangeDelegate != null)
             {
-                this.m_OnDatabaseChangeDelegate(a, b, c, d);
+                this.m_OnDatabaseChangeDelegate(dt, folderId, objId, newParentId);
             }
         }
 
-        public void OnMsgWndClosed(int a, int b)
+        public void OnMsgWndClosed(int msgWndId, int isMainWindow)
         {
             if (this.m_OnMsgWndClosedDelegate != null)
             {
-                this.m_OnMsgWndClosedDelegate(a, b);
+                this.m_OnMsgWndClosedDelegate(msgWndId, isMainWindow);
             }
         }
 
-        public void OnNewMsgWnd(int a)
+        public void OnNewMsgWnd(int msgWndId)
         {
             if (this.m_OnNewMsgWndDelegate != null)
             {
-                this.m_OnNewMsgWndDelegate(a);
+                this.m_OnNewMsgWndDelegate(msgWndId);
             }
         }
 
-        public void OnSendButtonMsgWndClicked(int a)
+        public void OnSendButtonMsgWndClicked(int msgWndId)
         {
             if (this.m_OnSendButtonMsgWndClickedDelegate != null)
             {
-                this.m_OnSendButtonMsgWndClickedDelegate(a);
+                this.m_OnSendButtonMsgWndClickedDelegate(msgWndId);
             }
         }
 
-        public void OnToolbarButtonMsgWndClicked(int a, int b, int c)
+        public void OnToolbarButtonMsgWndClicked(int toolbarId, int buttonId, int msgWndId)
         {
             if (this.m_OnToolbarButtonMsgWndClickedDelegate != null)
             {
-                this.m_OnToolbarButtonMsgWndClickedDelegate(a, b, c);
+                this.m_OnToolbarButtonMsgWndClickedDelegate(toolbarId, buttonId, msgWndId);
             }
         }
 
-        public void OnNewMessageInOutbox(int a)
+        public void OnNewMessageInOutbox(int msgId)
         {
             if (this.m_OnNewMessageInOutboxDelegate != null)
             {
-                this.m_OnNewMessageInOutboxDelegate(a);
+                this.m_OnNewMessageInOutboxDelegate(msgId);
             }
         }
 
@@ -159,11 +159,11 @@ namespace OEAPI
             }
         }
 
-        public void OnCurrentMessageChanged(int a)
+        public void OnCurrentMessageChanged(int msgId)
         {
             if (this.m_OnCurrentMessageChangedDelegate != null)
             {
-                this.m_OnCurrentMessageChangedDelegate(a);
+                this.m_OnCurrentMessageChangedDelegate(msgId);
             }
         }
 
@@ -175,27 +175,27 @@ namespace OEAPI
             }
         }
 
-        public void OnFolderSelectionChanged(int a)
+        public void OnFolderSelectionChanged(int folderId)
         {
             if (this.m_OnFolderSelectionChangedDelegate != null)
             {
-                this.m_OnFolderSelectionChangedDelegate(a);
+                this.m_OnFolderSelectionChangedDelegate(folderId);
             }
         }
 
-        public void OnMenuItemClicked(int a, int b)
+        public void OnMenuItemClicked(int menuIndex, int menuItemId)
         {
             if (this.m_OnMenuItemClickedDelegate != null)
             {
-                this.m_OnMenuItemClickedDelegate(a, b);
+                this.m_OnMenuItemClickedDelegate(menuIndex, menuItemId);
             }
         }
 
-        public void OnToolbarButtonClicked(int a, int b)
+        public void OnToolbarButtonClicked(int toolbarId, int buttonId)
         {
             if (this.m_OnToolbarButtonClickedDelegate != null)
             {
-                this.m_OnToolbarButtonClickedDelegate(a, b);
+                this.m_OnToolbarButtonClickedDelegate(toolbarId, buttonId);
             }
         }
 

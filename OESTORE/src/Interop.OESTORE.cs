@@ -108,13 +108,13 @@ namespace OESTORE
         /// <summary>
         /// Arguments pass through unchanged and in order: message id, then the unread value.
         /// </summary>
-        public void OnMessageUnreadChange(int a, int b)
+        public void OnMessageUnreadChange(int msgId, int unread)
         {
             // Without this check, an event with no subscriber would throw a NullReferenceException
             // back into the COM caller.
             if ((this.m_OnMessageUnreadChangeDelegate != null))
             {
-                this.m_OnMessageUnreadChangeDelegate(a, b);
+                this.m_OnMessageUnreadChangeDelegate(msgId, unread);
             }
         }
         
@@ -126,19 +126,19 @@ namespace OESTORE
             }
         }
         
-        public void OnMessageDeleted(int a)
+        public void OnMessageDeleted(int msgId)
         {
             if ((this.m_OnMessageDeletedDelegate != null))
             {
-                this.m_OnMessageDeletedDelegate(a);
+                this.m_OnMessageDeletedDelegate(msgId);
             }
         }
         
-        public void OnNewMessage(int a)
+        public void OnNewMessage(int msgId)
         {
             if ((this.m_OnNewMessageDelegate != null))
             {
-                this.m_OnNewMessageDelegate(a);
+                this.m_OnNewMessageDelegate(msgId);
             }
         }
         
@@ -179,51 +179,51 @@ namespace OESTORE
         /// <summary>
         /// Both arguments go to the handler in the order received.
         /// </summary>
-        public void OnNewMessage(int a, int b)
+        public void OnNewMessage(int folderId, int newMsgId)
         {
             if ((this.m_OnNewMessageDelegate != null))
             {
-                this.m_OnNewMessageDelegate(a, b);
+                this.m_OnNewMessageDelegate(folderId, newMsgId);
             }
         }
         
-        public void OnFolderUnreadChanged(int a)
+        public void OnFolderUnreadChanged(int folderId)
         {
             if ((this.m_OnFolderUnreadChangedDelegate != null))
             {
-                this.m_OnFolderUnreadChangedDelegate(a);
+                this.m_OnFolderUnreadChangedDelegate(folderId);
             }
         }
         
-        public void OnFolderMoved(int a)
+        public void OnFolderMoved(int folderId)
         {
             if ((this.m_OnFolderMovedDelegate != null))
             {
-                this.m_OnFolderMovedDelegate(a);
+                this.m_OnFolderMovedDelegate(folderId);
             }
         }
         
-        public void OnFolderRenamed(int a)
+        public void OnFolderRenamed(int folderId)
         {
             if ((this.m_OnFolderRenamedDelegate != null))
             {
-                this.m_OnFolderRenamedDelegate(a);
+                this.m_OnFolderRenamedDelegate(folderId);
             }
         }
         
-        public void OnFolderDeleted(int a)
+        public void OnFolderDeleted(int folderId)
         {
             if ((this.m_OnFolderDeletedDelegate != null))
             {
-                this.m_OnFolderDeletedDelegate(a);
+                this.m_OnFolderDeletedDelegate(folderId);
             }
         }
         
-        public void OnFolderCreated(int a)
+        public void OnFolderCreated(int folderId)
         {
             if ((this.m_OnFolderCreatedDelegate != null))
             {
-                this.m_OnFolderCreatedDelegate(a);
+                this.m_OnFolderCreatedDelegate(folderId);
             }
         }
         
